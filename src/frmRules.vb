@@ -29,7 +29,7 @@ Public Class frmRules
         ' the blue title and cf2 is the brown headings.
         str.Append("{\colortbl ;\red0\green0\blue255;\red165\green42\blue42;}")
         ' Style s2 tags the title and s1 tags the section headings.
-        str.Append("{\stylesheet{ Normal;}{\s1 heading 1;}{\s2 heading 2;}}")
+        str.Append("{\stylesheet{\s0 Normal;}{\s1 heading 1;}{\s2 heading 2;}}")
         ' This opens three groups and the fillBlip entry opens three more. The six closing braces
         ' after it must close them all, or the rules text would be swallowed into the background
         ' group.
