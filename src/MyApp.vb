@@ -41,7 +41,7 @@ Public Class MyApp
     ''' <summary>
     ''' Lays out the spots for the card size. Player 2's two rows lie on top, turned towards player
     ''' 1, whose rows lie below; each row holds five slots. Left of the slots one column holds
-    ''' P2Temp, Deck, Discard and P1Temp, clear of the turn arrow at x 5 to 82. Every player's spots
+    ''' P2Temp, Deck, Discard and P1Temp, clear of the turn arrow at x 5 to 82 (or to 96 where Mono scales it). Every player's spots
     ''' are laid out, whatever the number of players.
     ''' </summary>
     Public Sub ResetPlayerCount(ByVal cdSize As Consts.CardSize, ByVal iPlayers As Integer)
@@ -60,10 +60,10 @@ Public Class MyApp
         rows(3) = rows(2) + stepY
 
         ValidXYs.Clear()
-        ValidXYs.Add(New ValidXY("P2Temp", 90, rows(0)))
-        ValidXYs.Add(New ValidXY("Deck", 90, rows(1)))
-        ValidXYs.Add(New ValidXY("Discard", 90, rows(2)))
-        ValidXYs.Add(New ValidXY("P1Temp", 90, rows(3)))
+        ValidXYs.Add(New ValidXY("P2Temp", 100, rows(0)))
+        ValidXYs.Add(New ValidXY("Deck", 100, rows(1)))
+        ValidXYs.Add(New ValidXY("Discard", 100, rows(2)))
+        ValidXYs.Add(New ValidXY("P1Temp", 100, rows(3)))
         For i = 1 To 5
             ValidXYs.Add(New ValidXY("P2C" & (i + 5), 100 + stepX * (6 - i), rows(0)))
             ValidXYs.Add(New ValidXY("P2C" & i, 100 + stepX * (6 - i), rows(1)))

@@ -39,7 +39,7 @@ Public Class HelpAndStatisticsTests
 
         Dim played As Card = Flip(frm, "X")
         Assert.True(mine.TimerEnabled)
-        Pump(1.2)
+        Pump(Function() Figures(mine)(0).StartsWith("Time 0:01"))
         Assert.Equal({"Time 0:01   Turns 0", "Time 0:01   Turns 0"}, Figures(mine))
         Drag(frm, played, "Discard")
         Assert.False(mine.TimerEnabled)

@@ -61,6 +61,15 @@ Module Player
         Return cd
     End Function
 
+    Public ReadOnly Numbers() As String = Enumerable.Range(1, 10).Select(Function(i) i.ToString).ToArray
+
+    ''' <summary>
+    ''' The first of the types given that a face-down deck card has.
+    ''' </summary>
+    Function InDeck(ByVal frm As frmSurface, ByVal ParamArray types() As String) As String
+        Return types.First(Function(t) CardsAt(frm, "Deck").Any(Function(c) c.Type = t AndAlso Not c.FaceUp))
+    End Function
+
     Function DealtTo(ByVal frm As frmSurface, ByVal player As String) As Integer
         Return frm.Cards.Count(Function(c) c.ClosestValidXY.Name.StartsWith(player & "C"))
     End Function
@@ -71,9 +80,12 @@ Module Player
         Return url.ToString
     End Function
 
-    Sub Pump(ByVal seconds As Double)
-        Dim until As Date = Now.AddSeconds(seconds)
-        Do While Now < until
+    ''' <summary>
+    ''' Handles window messages until done, or for twenty seconds at most.
+    ''' </summary>
+    Sub Pump(ByVal done As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(20)
+        Do Until done() OrElse Now > until
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop

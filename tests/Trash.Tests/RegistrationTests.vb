@@ -148,8 +148,8 @@ Public Class RegistrationTests
     Public Sub EveryAsyncOperationReportsTheRefusalThroughItsCompletedEvent()
         StartService()
         Dim svc As New solmera.Service
-        Dim errors As New Dictionary(Of String, Exception)
-        ' Calls under way together each need their own user state.
+        Dim errors As New Concurrent.ConcurrentDictionary(Of String, Exception)
+        ' Calls under way together each need their own user state, and may complete on other threads.
         AddHandler svc.WebAddCompleted, Sub(s, e) errors(e.UserState) = e.Error
         AddHandler svc.WebMultiplyCompleted, Sub(s, e) errors(e.UserState) = e.Error
         AddHandler svc.GetLicenseCompleted, Sub(s, e) errors(e.UserState) = e.Error
@@ -162,10 +162,7 @@ Public Class RegistrationTests
         svc.GetTrialCodeAsync("player@example.com", "GetTrialCode")
         svc.AddLicenseAsync("player@example.com", "code", "AddLicense")
         svc.NotTakenAsync("code", False, "NotTaken")
-        Dim until As Date = Now.AddSeconds(20)
-        Do While errors.Count < 6 AndAlso Now < until
-            Pump(0.1)
-        Loop
+        Pump(Function() errors.Count = 6)
         For Each op As KeyValuePair(Of String, Exception) In errors
             Assert.IsType(Of Web.Services.Protocols.SoapException)(op.Value)
             Assert.StartsWith(op.Key & "(", op.Value.Message)

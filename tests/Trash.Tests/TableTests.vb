@@ -29,8 +29,9 @@ Public Class TableTests
             Sub() Press(frm, Keys.Control Or Keys.N),
             Sub() frm.NewToolStripButton.PerformClick()}
         For Each newGame As Action In deal
-            Dim played As Card = Flip(frm, "3")
-            Drag(frm, played, "P1C3")
+            Dim n As String = InDeck(frm, Numbers)
+            Dim played As Card = Flip(frm, n)
+            Drag(frm, played, "P1C" & n)
             newGame()
             Assert.True(played.IsDisposed)
             Assert.Equal("Two Players", frm.Text)
@@ -56,11 +57,12 @@ Public Class TableTests
     Public Sub TurnPlayedByDragging()
         frm = NewTable()
         frm.mnuFileNew1.PerformClick()
-        Dim seven As Card = Flip(frm, "7")
-        Assert.True(seven.FaceUp)
-        Dim dealt As Card = CardsAt(frm, "P1C7").Single
-        Drag(frm, seven, "P1C7")
-        Assert.Same(seven, CardsAt(frm, "P1C7").Last)
+        Dim n As String = InDeck(frm, Numbers)
+        Dim number As Card = Flip(frm, n)
+        Assert.True(number.FaceUp)
+        Dim dealt As Card = CardsAt(frm, "P1C" & n).Single
+        Drag(frm, number, "P1C" & n)
+        Assert.Same(number, CardsAt(frm, "P1C" & n).Last)
         Assert.Same(dealt, CardsAt(frm, "P1Temp").Single)
         Assert.True(dealt.FaceUp)
 
@@ -111,15 +113,18 @@ Public Class TableTests
     Public Sub JokersPlayAnywhereAndMoveOnOnlyWhenWild(ByVal wild As Boolean)
         frm = NewTable()
         frm.app.JokersWildYN = wild
-        frm.mnuFileNew1.PerformClick()
-        Dim slot As Integer = Enumerable.Range(1, 9).First(Function(i) CardsAt(frm, "Deck").Any(Function(c) c.Type = i.ToString))
+        Do
+            frm.mnuFileNew1.PerformClick()
+        Loop Until CardsAt(frm, "Deck").Any(Function(c) c.Type = "J")
+        ' Card number 0, a One, passes for no card in the joker rules, so the slot is 2 to 9.
+        Dim slot As String = InDeck(frm, Numbers.Skip(1).Take(8).ToArray)
         Dim joker As Card = Flip(frm, "J")
         Drag(frm, joker, "P1C" & slot)
         Assert.Equal("P1C" & slot, joker.ClosestValidXY.Name)
         Drag(frm, CardsAt(frm, "P1Temp").Single, "Discard")
 
         ' A card that fits the joker's slot turns up, so a wild joker may move to a face-down slot.
-        Dim fits As Card = Flip(frm, slot.ToString)
+        Dim fits As Card = Flip(frm, slot)
         Drag(frm, joker, "P1C10")
         If wild Then
             Assert.Equal("P1C10", joker.ClosestValidXY.Name)
@@ -192,7 +197,8 @@ Public Class TableTests
         frm = NewTable()
         frm.WindowState = FormWindowState.Normal
         frm.Size = New Size(800, 600)
-        Drag(frm, Flip(frm, "5"), "P1C5")
+        Dim n As String = InDeck(frm, Numbers)
+        Drag(frm, Flip(frm, n), "P1C" & n)
         Dim spots As Dictionary(Of Card, String) = frm.Cards.ToDictionary(Function(c) c, Function(c) c.ClosestValidXY.Name)
         For Each size As Size In {New Size(1024, 768), New Size(800, 600)}
             frm.Size = size
@@ -202,6 +208,13 @@ Public Class TableTests
                 Assert.Equal(w, cd.Width)
             Next
             Assert.Equal(frm.app.ValidXYs.GetXY("Discard").Point, frm.cdDiscard.Location)
+            Dim spot As Func(Of ValidXY, Rectangle) = Function(xy) New Rectangle(xy.Point, frm.cdDiscard.Size)
+            Dim all As List(Of Rectangle) = frm.app.ValidXYs.Select(spot).ToList
+            Assert.False(all.Any(Function(a) all.Any(Function(b) a <> b AndAlso a.IntersectsWith(b))))
+            Assert.True(all.All(Function(r) r.Left > frm.picTurn.Right AndAlso r.Top >= frm.ToolStrip.Bottom AndAlso r.Bottom <= frm.StatusStrip.Top))
+            For Each player As String In {"P1", "P2"}
+                Assert.True(frm.app.ValidXYs.Where(Function(xy) xy.Name.StartsWith(player & "C")).All(Function(xy) xy.X > spot(frm.app.ValidXYs.GetXY(player & "Temp")).Right))
+            Next
             Assert.True(frm.Controls.OfType(Of GameStatistics).All(Function(g) g.Right <= frm.ClientSize.Width AndAlso g.Top >= 0))
         Next
     End Sub
