@@ -41,8 +41,8 @@ Public Class MyApp
     ''' <summary>
     ''' Lays out the spots for the card size. Player 2's two rows lie on top, turned towards player
     ''' 1, whose rows lie below; each row holds five slots. Left of the slots one column holds
-    ''' P2Temp, Deck, Discard and P1Temp, clear of the turn arrow at x 5 to 82 (or to 96 where Mono scales it). Every player's spots
-    ''' are laid out, whatever the number of players.
+    ''' P2Temp, Deck, Discard and P1Temp, clear of the turn arrow at x 5 to 82 (96 where Mono
+    ''' scales it up). Every player's spots are laid out, whatever the number of players.
     ''' </summary>
     Public Sub ResetPlayerCount(ByVal cdSize As Consts.CardSize, ByVal iPlayers As Integer)
         Dim stepX As Integer = 70
