@@ -56,10 +56,14 @@ Module Player
     ''' </summary>
     Function Flip(ByVal frm As frmSurface, ByVal sType As String) As Card
         Dim cd As Card = CardsAt(frm, "Deck").First(Function(c) c.Type = sType AndAlso Not c.FaceUp)
-        Mouse(cd, "OnMouseDown")
-        Mouse(cd, "OnMouseUp")
+        Click(cd)
         Return cd
     End Function
+
+    Sub Click(ByVal cd As Card)
+        Mouse(cd, "OnMouseDown")
+        Mouse(cd, "OnMouseUp")
+    End Sub
 
     Public ReadOnly Numbers() As String = Enumerable.Range(1, 10).Select(Function(i) i.ToString).ToArray
 

@@ -39,7 +39,6 @@ Public Class RegistrationTests
         End Using
         Dim licensed As Boolean = state = Consts.LicenseState.Licensed
         Assert.Equal({trialButton, confirmField, Not confirmField, Not licensed, licensed}, seen)
-        frm.Dispose()
     End Sub
 
     <Fact>
@@ -125,7 +124,6 @@ Public Class RegistrationTests
             Assert.Equal("Deck", cd.ClosestValidXY.Name)
             Assert.StartsWith("Your Trial License Code has expired.", dlg.Seen(1))
         End Using
-        frm.Dispose()
     End Sub
 
     <Fact>

@@ -69,8 +69,7 @@ Public Class TableTests
         ' While a card waits in the Holding Bin no deck card turns up, and a drop on the other
         ' player's slots snaps back.
         Dim deckCard As Card = CardsAt(frm, "Deck").Last
-        Mouse(deckCard, "OnMouseDown")
-        Mouse(deckCard, "OnMouseUp")
+        Click(deckCard)
         Assert.False(deckCard.FaceUp)
         Drag(frm, dealt, "P2C1")
         Assert.Equal("P1Temp", dealt.ClosestValidXY.Name)
