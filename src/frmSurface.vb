@@ -709,7 +709,7 @@ Partial Friend Class frmSurface
         ' The player's clock starts on the first release in their turn.
         If m_iInRound = 1 Then
             If app.ShowStats Then
-                If Not m_objGmStats1.TimerEnabled Then
+                If Not (m_objGmStats1 Is Nothing) AndAlso Not m_objGmStats1.TimerEnabled Then
                     m_objGmStats1.EnableTimer()
                 End If
 
@@ -758,7 +758,7 @@ Partial Friend Class frmSurface
 
                         If bOK AndAlso m_iInRound = 1 Then
                             If app.ShowStats Then
-                                If Not m_objGmStats1.TimerEnabled Then
+                                If Not (m_objGmStats1 Is Nothing) AndAlso Not m_objGmStats1.TimerEnabled Then
                                     m_objGmStats1.EnableTimer()
                                 End If
                             End If
@@ -1108,7 +1108,7 @@ Legal_drop_location:
 
         If m_iInRound = 2 Then
             If app.ShowStats Then
-                If Not m_objGmStats2.TimerEnabled Then
+                If Not (m_objGmStats2 Is Nothing) AndAlso Not m_objGmStats2.TimerEnabled Then
                     m_objGmStats2.EnableTimer()
                 End If
 
@@ -1283,7 +1283,7 @@ Legal_drop_location:
     ''' counted it, then shows the result.
     ''' </summary>
     Private Sub CallShowWinner(ByVal iWinner As Consts.WhoWon)
-        If app.ShowStats Then
+        If app.ShowStats AndAlso m_objGmStats1 IsNot Nothing Then
             m_objGmStats1.DisableTimer()
             If m_objGmStats2 IsNot Nothing Then
                 m_objGmStats2.DisableTimer()

@@ -192,6 +192,31 @@ Public Class TableTests
     End Sub
 
     <Fact>
+    Public Sub ShowStatisticsTurnedOnInAGameTakesEffectAtTheNextDeal()
+        frm = NewTable()
+        frm.mnuToolsShowStats.PerformClick()
+        frm.mnuFileNew.PerformClick()
+        frm.mnuToolsShowStats.PerformClick()
+        Dim mine As Card = Flip(frm, "X")
+        Assert.True(mine.FaceUp)
+        Drag(frm, mine, "Discard")
+        Assert.Equal(2, frm.m_iRound)
+        Assert.NotSame(mine, CardsAt(frm, "Discard").Last)
+        Assert.Empty(frm.Controls.OfType(Of GameStatistics))
+        frm.mnuFileNew.PerformClick()
+        Assert.Equal(2, frm.Controls.OfType(Of GameStatistics).Count)
+
+        ' A round won before the next deal is shown without panels too.
+        frm.mnuToolsShowStats.PerformClick()
+        frm.PrepGame(2, 1)
+        frm.mnuToolsShowStats.PerformClick()
+        Using dlg As New Dialogs(DialogResult.No)
+            Drag(frm, Flip(frm, "1"), "Discard")
+            Assert.Equal({"I win!", "Play again?"}, dlg.Seen)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ResizingKeepsEveryCardOnItsSpot()
         frm = NewTable()
         frm.WindowState = FormWindowState.Normal
