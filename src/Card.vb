@@ -234,15 +234,19 @@ Public Class Card
         ' Draw the body rectangle.
         gr.DrawRectangle(Pens.Black, Me.ClientRectangle)
 
+        gr.FillRectangle(brBody, Me.ClientRectangle)
+        ' The selection outline is drawn over the fill, along the edges of the card's own bitmap.
         If Selected Then
             gr.DrawRectangle(Pens.Black, _
-                rctBody.X - 1, rctBody.Y - 1, rctBody.Width + 2, rctBody.Height + 2)
+                0, 0, rctBody.Width - 1, rctBody.Height - 1)
         End If
-        gr.FillRectangle(brBody, Me.ClientRectangle)
 
         ' Text drawn later still appears, since gr keeps drawing into the bitmap now held in
-        ' Image.
+        ' Image. The image replaced is the card's own (image lists hand out copies), so it is
+        ' released.
+        Dim oldImage As Image = Me.Image
         Me.Image = local_bm
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
         If FaceUp Then
         Else
@@ -295,6 +299,8 @@ Public Class Card
         End If
 
 EndOfShow:
+        gr.Dispose()
+        If Me.Image IsNot local_bm Then local_bm.Dispose()
     End Sub
 
     ''' <summary>

@@ -540,6 +540,9 @@ Partial Friend Class frmSurface
         For j = 0 To 51
             Me.Controls.Add(Cards(j))
         Next
+        gr.Dispose()
+        bm.Dispose()
+        crd.Dispose()
     End Sub
 
 
@@ -929,7 +932,7 @@ Partial Friend Class frmSurface
                                         bOK = bJkr
                                     End If
                                 ElseIf Mid(m_xyPrevPos.Name, 2, 1) = "2" Then
-                                    If m_iP2TempCdNr > 0 Then
+                                    If m_iP2TempCdNr > -1 Then
                                         cdJkr = GetCard(m_iP2TempCdNr)
                                         bJkr = app.JokersWildYN AndAlso cdJkr.Type = Strings.Right(m_xyPrevPos.Name, Len(m_xyPrevPos.Name) - 3)
                                         bOK = bJkr
@@ -1564,12 +1567,12 @@ Dont_do_this2:
         'Set the actual Top/left positions of the two controls, if set to be used
         Dim cdS As Consts.CardSize
         Dim xy As ValidXY = app.ValidXYs.GetXY("P1C10")
-        Dim cd As New Card(cdS)
         cdS = Consts.CardSize.Default
 
         If Me.Height >= 750 OrElse Me.Width >= 1000 Then
             cdS = Consts.CardSize.Big
         End If
+        Dim cd As New Card(cdS)
 
         If m_objGmStats1 IsNot Nothing Then
             With m_objGmStats1
@@ -1585,6 +1588,7 @@ Dont_do_this2:
             End With
 
         End If
+        cd.Dispose()
 
     End Sub
 
@@ -1655,6 +1659,7 @@ Dont_do_this2:
         abox.btnHomePg.Visible = True
         abox.OKButton.Visible = True
         abox.ShowDialog()
+        abox.Dispose()
 
     End Sub
 
@@ -1703,5 +1708,6 @@ Dont_do_this2:
         frm.SetMyApp(app)
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 End Class

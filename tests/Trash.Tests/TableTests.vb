@@ -65,6 +65,9 @@ Public Class TableTests
         Assert.Same(number, CardsAt(frm, "P1C" & n).Last)
         Assert.Same(dealt, CardsAt(frm, "P1Temp").Single)
         Assert.True(dealt.FaceUp)
+        ' The card turned up while held shows the selection outline; the one uncovered does not.
+        Assert.Equal(Color.Black.ToArgb, CType(number.Image, Bitmap).GetPixel(0, 0).ToArgb)
+        Assert.Equal(Color.White.ToArgb, CType(dealt.Image, Bitmap).GetPixel(0, 0).ToArgb)
 
         ' While a card waits in the Holding Bin no deck card turns up, and a drop on the other
         ' player's slots snaps back.
