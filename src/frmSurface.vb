@@ -1684,7 +1684,7 @@ Dont_do_this2:
     ''' <summary>
     ''' Bound to the one-player menu item and the hidden Open button; it starts a one-player game.
     ''' </summary>
-    Private Sub OpenFile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileNew1.Click, OpenToolStripButton.Click
+    Private Sub NewGameOnePlayer(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileNew1.Click, OpenToolStripButton.Click
         PrepGame(1, 10)
     End Sub
 
